@@ -1,6 +1,6 @@
 Option Explicit On
 
-Module modErrorHandling
+Public Module modErrorHandling
 
     Public gsErrorLogFile As String = My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & "_ErrorLog.txt"
 
