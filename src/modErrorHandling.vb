@@ -10,11 +10,11 @@ Public Module modErrorHandling
     ''' </summary>
     Public Function WriteToErrorLog(sModulemName As String, sRoutine As String, sText As String, Optional ERL As Long = 0) As Boolean
         WriteToErrorLog = False
+        Dim oStream As System.IO.StreamWriter = Nothing
         Try
 
 
             Dim CurrMsg As String = ""
-            Dim oStream As System.IO.StreamWriter
             Dim fi As System.IO.FileInfo
 
             ' Uses local time.
@@ -43,6 +43,11 @@ Public Module modErrorHandling
             WriteToErrorLog = True
         Catch ex As Exception
             WriteToErrorLog = False
+            ' Releases the file even when writing it failed; a second failure on closing is ignored.
+            Try
+                If oStream IsNot Nothing Then oStream.Close()
+            Catch
+            End Try
         End Try
     End Function
 
