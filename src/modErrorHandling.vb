@@ -8,7 +8,7 @@ Public Module modErrorHandling
     ''' Returns True only once the entry is written; any failure, such as a folder that can't be
     ''' written to, returns False instead of throwing.
     ''' </summary>
-    Public Function WriteToErrorLog(sModulemName As String, sRoutine As String, sText As String, Optional ERL As Long = 0) As Boolean
+    Public Function WriteToErrorLog(sModuleName As String, sRoutine As String, sText As String, Optional ERL As Long = 0) As Boolean
         WriteToErrorLog = False
         Dim oStream As System.IO.StreamWriter = Nothing
         Try
@@ -19,7 +19,7 @@ Public Module modErrorHandling
 
             ' Uses local time.
             CurrMsg = CurrMsg & "Date/Time: " & Format(Now(), "yyyy-MM-dd HH:mm:ss") & vbCrLf
-            CurrMsg = CurrMsg & "Module Name: " & sModulemName & vbCrLf
+            CurrMsg = CurrMsg & "Module Name: " & sModuleName & vbCrLf
             CurrMsg = CurrMsg & "Routine: " & sRoutine & vbCrLf
             ' Shows 0 when the caller passes no line number.
             CurrMsg = CurrMsg & "Line Number: " & CStr(ERL) & vbCrLf
